@@ -48,3 +48,16 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.Reconciliation.My.MySettings
+            Get
+                Return Global.Reconciliation.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

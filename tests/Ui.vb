@@ -30,10 +30,17 @@ Public Module Ui
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
-            ElseIf f.GetType().Name = "FileDialogForm" Then
-                Dim dlg As Object = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                CType(dlg, FileDialog).FileName = OpenFile
-                f.DialogResult = DialogResult.OK
+            ElseIf f.GetType().Name = "DialogForm" Then
+                ' The file dialog: the file name typed into its editable box, then Open or Save.
+                Dim all As New List(Of Control)
+                Dim stack As New Stack(Of Control)({f})
+                Do While stack.Count > 0
+                    For Each c As Control In stack.Pop().Controls
+                        all.Add(c) : stack.Push(c)
+                    Next
+                Loop
+                all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = OpenFile
+                all.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
             End If
         Next
     End Sub

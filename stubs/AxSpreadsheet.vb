@@ -257,7 +257,7 @@ Namespace AxOWC11
                     If cl IsNot Nothing Then
                         Dim right As Boolean = cl.HorizontalAlignment = -4152 OrElse (cl.HorizontalAlignment = 0 AndAlso cl.Value IsNot Nothing AndAlso Not TypeOf cl.Value Is String)
                         TextRenderer.DrawText(g, Worksheet.CellText(cl), Font, cr, Color.Black,
-                                              TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or If(right, TextFormatFlags.Right, TextFormatFlags.Left))
+                                              TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix Or If(right, TextFormatFlags.Right, TextFormatFlags.Left))
                     End If
                     If rp.Key = act.R1 AndAlso cp.Key = act.C1 Then g.DrawRectangle(New Pen(Color.Black, 2), cr.X + 1, cr.Y + 1, cr.Width - 3, cr.Height - 3)
                 Next

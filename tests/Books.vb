@@ -34,4 +34,21 @@ Public Module Books
         End Using
         Return file
     End Function
+
+    ''' <summary>Opens a file into sheet 1 through the Open button and the file dialog.</summary>
+    Public Function Load1(ByVal f As frmMain, ByVal file As String) As frmMain
+        Ui.OpenFile = file
+        f.bLoad1.PerformClick()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>A fresh main window with one workbook in each sheet.</summary>
+    Public Function Both(ByVal rows1() As String, ByVal rows2() As String) As frmMain
+        Dim f As frmMain = Load1(Ui.Main(), Make("one.xls", rows1))
+        Ui.OpenFile = Make("two.xlsx", rows2)
+        f.bLoad2.PerformClick()
+        Application.DoEvents()
+        Return f
+    End Function
 End Module

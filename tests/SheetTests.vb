@@ -2,14 +2,6 @@ Imports System.IO
 Imports System.Reflection
 
 Public Class SheetTests
-    Private Shared Function Both(ByVal rows1() As String, ByVal rows2() As String) As frmMain
-        Dim f As frmMain = WorkbookTests.Load1(Ui.Main(), Books.Make("one.xls", rows1))
-        Ui.OpenFile = Books.Make("two.xlsx", rows2)
-        f.bLoad2.PerformClick()
-        Application.DoEvents()
-        Return f
-    End Function
-
     Private Shared Function Visible(ByVal ws As OWC11.Worksheet) As String
         Dim names As New List(Of String)
         For r As Integer = 2 To ws.UsedRange.Rows.Count
@@ -20,7 +12,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub MatchListsCommonValuesAndViewsFilterBothSheets()
-        Dim f As frmMain = Both({"Name,Amount", "Ann,1", "bob,2", "Cy,3"}, {"Client,Sum", "ANN,5", "Bob,6", "Dee,7", "Ann,8"})
+        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,1", "bob,2", "Cy,3"}, {"Client,Sum", "ANN,5", "Bob,6", "Dee,7", "Ann,8"})
         f.bMatch.PerformClick()
         Assert.Equal({"Ann", "bob"}, f.cbxValues.Items.Cast(Of String).ToArray())
         f.rbMatched.Checked = True
@@ -39,7 +31,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub TotalsCoverTheVisibleNumbersUnderTheHeader()
-        Dim f As frmMain = Both({"Name,Amount", "Ann,10", "Bob,20", "Cy,30", "Dee,40"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,10", "Bob,20", "Cy,30", "Dee,40"}, {"A", "1"})
         Dim ws As OWC11.Worksheet = f.AxSpreadsheet1.ActiveSheet
         ws.Rows(5).Hidden = True
         ws.Range(ws.Cells(1, 1), ws.Cells(5, 2)).Select()
@@ -59,7 +51,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub HideShowTogglesWholeColumnsAndRows()
-        Dim f As frmMain = Both({"Name,Amount,Note", "Ann,10,x", "Bob,20,y"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Amount,Note", "Ann,10,x", "Bob,20,y"}, {"A", "1"})
         Dim ws As OWC11.Worksheet = f.AxSpreadsheet1.ActiveSheet
         ws.Range(ws.Cells(1, 2), ws.Cells(1, 3)).EntireColumn.Select()
         f.bHideShow1.PerformClick()
@@ -77,7 +69,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub DeletingRowsSparesTheHiddenOnes()
-        Dim f As frmMain = Both({"Name", "Ann", "Bob", "Cy", "Dee"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name", "Ann", "Bob", "Cy", "Dee"}, {"A", "1"})
         Dim ws As OWC11.Worksheet = f.AxSpreadsheet1.ActiveSheet
         ws.Rows(3).Hidden = True
         ws.Range(ws.Cells(2, 1), ws.Cells(4, 1)).EntireRow.Select()
@@ -89,7 +81,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub CtrlFFindsNextAndPrevious()
-        Dim f As frmMain = Both({"Name,Other", "Ann,bob", "Bob,x", "Cy,BOB"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Other", "Ann,bob", "Bob,x", "Cy,BOB"}, {"A", "1"})
         Dim ws As OWC11.Worksheet = f.AxSpreadsheet1.ActiveSheet
         ws.Cells(2, 2).Select()
         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.AxSpreadsheet1, {New KeyEventArgs(Keys.Control Or Keys.F)})
@@ -110,7 +102,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub PrintWritesTheVisibleRows()
-        Dim f As frmMain = Both({"Name,Amount", "Ann,10", "Bob,20"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,10", "Bob,20"}, {"A", "1"})
         f.AxSpreadsheet1.ActiveSheet.Rows(2).Hidden = True
         Dim dir As String = Path.Combine(Environment.CurrentDirectory, "Printed")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
@@ -121,7 +113,7 @@ Public Class SheetTests
 
     <Fact>
     Public Sub MailPutsTheSheetWithItsHiddenRowsIntoTheOutbox()
-        Dim f As frmMain = Both({"Name,Amount", "Ann,10", "Bob,20"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,10", "Bob,20"}, {"A", "1"})
         f.AxSpreadsheet1.ActiveSheet.Rows(2).Hidden = True
         Dim dir As String = Path.Combine(Environment.CurrentDirectory, "Outbox")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)

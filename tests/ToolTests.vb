@@ -2,14 +2,6 @@ Imports System.IO
 Imports System.Reflection
 
 Public Class ToolTests
-    Private Shared Function Both(ByVal rows1() As String, ByVal rows2() As String) As frmMain
-        Dim f As frmMain = WorkbookTests.Load1(Ui.Main(), Books.Make("one.xls", rows1))
-        Ui.OpenFile = Books.Make("two.xlsx", rows2)
-        f.bLoad2.PerformClick()
-        Application.DoEvents()
-        Return f
-    End Function
-
     Private Shared Function Row(ByVal ws As OWC11.Worksheet, ByVal r As Integer) As String
         Dim cells As New List(Of String)
         For c As Integer = 1 To ws.UsedRange.Columns.Count
@@ -24,7 +16,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub PivotTableTotalsBothSheetsAndDrillsDown()
-        Dim f As frmMain = Both({"Ref,Amount", "A,10", "B,5", "A,15"}, {"Ref,Paid", "a,20", "C,3"})
+        Dim f As frmMain = Books.Both({"Ref,Amount", "A,10", "B,5", "A,15"}, {"Ref,Paid", "a,20", "C,3"})
         f.Button1.PerformClick()
         Dim p As frmPivotWiz = Global.Reconciliation.My.MyProject.Forms.frmPivotWiz
         p.cbxValue1.SelectedIndex = 1 : p.cbxValue2.SelectedIndex = 1
@@ -49,7 +41,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub PivotTableFiltersByValueListsAndStopsOnInvalidNumbers()
-        Dim f As frmMain = Both({"Ref,Amount", "A,10", "B,x", "A,15"}, {"Ref,Paid", "A,20"})
+        Dim f As frmMain = Books.Both({"Ref,Amount", "A,10", "B,x", "A,15"}, {"Ref,Paid", "A,20"})
         f.Button1.PerformClick()
         Dim p As frmPivotWiz = Global.Reconciliation.My.MyProject.Forms.frmPivotWiz
         p.cbxValue1.SelectedIndex = 1 : p.cbxValue2.SelectedIndex = 1
@@ -71,7 +63,7 @@ Public Class ToolTests
         Dim f As frmMain = Ui.Main()
         f.Button1.PerformClick()
         Assert.Equal("Spreadsheet 1: no columns found", Ui.Messages.Last())
-        f = Both({"Ref", "A"}, {"Ref", "A"})
+        f = Books.Both({"Ref", "A"}, {"Ref", "A"})
         f.bNames.PerformClick()
         f.Button1.PerformClick()
         Assert.Equal("Close the Names Matching Tool before using the Pivot Table Builder", Ui.Messages.Last())
@@ -79,7 +71,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub NamesMatchingFindsSimilarNamesAndReplacesThem()
-        Dim f As frmMain = Both({"Client", "Smith Ltd", "Jones", "Smith Ltd"}, {"Name", "SMITH LTD.", "Mr Smith", "Brown", "Jonson"})
+        Dim f As frmMain = Books.Both({"Client", "Smith Ltd", "Jones", "Smith Ltd"}, {"Name", "SMITH LTD.", "Mr Smith", "Brown", "Jonson"})
         f.bNames.PerformClick()
         Dim n As frmNames = Global.Reconciliation.My.MyProject.Forms.frmNames
         Application.DoEvents()

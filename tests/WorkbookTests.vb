@@ -1,16 +1,9 @@
 Imports System.IO
 
 Public Class WorkbookTests
-    Friend Shared Function Load1(ByVal f As frmMain, ByVal file As String) As frmMain
-        Ui.OpenFile = file
-        f.bLoad1.PerformClick()
-        Application.DoEvents()
-        Return f
-    End Function
-
     <Fact>
     Public Sub OpenShowsColumnsAndRows()
-        Dim f As frmMain = Load1(Ui.Main(), Books.Make("open.xlsx", {"Name,Amount", "Ann,10", "Bob,20"}))
+        Dim f As frmMain = Books.Load1(Ui.Main(), Books.Make("open.xlsx", {"Name,Amount", "Ann,10", "Bob,20"}))
         Assert.Equal({"Name", "Amount"}, f.cbxCol1.Items.Cast(Of String).ToArray())
         Assert.Equal("Rows:  3 of  3", f.lRows1.Text)
         Assert.Equal("Ann", f.AxSpreadsheet1.ActiveSheet.Cells(2, 1).Text)
@@ -21,14 +14,14 @@ Public Class WorkbookTests
     Public Sub OpenOfAFileThatIsNoWorkbookReportsIt()
         Dim bad As String = Path.Combine(Path.GetTempPath(), "recon-tests", "bad.xls")
         File.WriteAllText(bad, "not a workbook")
-        Dim f As frmMain = Load1(Ui.Main(), bad)
+        Dim f As frmMain = Books.Load1(Ui.Main(), bad)
         Assert.StartsWith("Error opening file:", Ui.Messages.Single())
         Assert.Equal("", f.lRows1.Text)
     End Sub
 
     <Fact>
     Public Sub TextColumnsBecomeGeneralWhenTheUserAgrees()
-        Dim f As frmMain = Load1(Ui.Main(), Books.Make("text.xls", {"Id,Name", "'12,Ann", "'7,Bob"}))
+        Dim f As frmMain = Books.Load1(Ui.Main(), Books.Make("text.xls", {"Id,Name", "'12,Ann", "'7,Bob"}))
         Assert.Contains("TEXT format", Ui.Messages.Single())
         Assert.Equal(12.0, f.AxSpreadsheet1.ActiveSheet.Cells(2, 1).Value)
         Assert.Equal("", f.AxSpreadsheet1.ActiveSheet.Cells(2, 1).NumberFormat)
@@ -38,14 +31,14 @@ Public Class WorkbookTests
     Public Sub TextColumnsStayWhenTheUserRefuses()
         Dim f As frmMain = Ui.Main()
         Ui.Answer = DialogResult.No
-        Load1(f, Books.Make("text-no.xls", {"Id,Name", "'12,Ann"}))
+        Books.Load1(f, Books.Make("text-no.xls", {"Id,Name", "'12,Ann"}))
         Assert.Equal("12", f.AxSpreadsheet1.ActiveSheet.Cells(2, 1).Value)
         Assert.Equal("@", f.AxSpreadsheet1.ActiveSheet.Cells(2, 1).NumberFormat)
     End Sub
 
     <Fact>
     Public Sub SwitchingSheetRefillsColumnsAndClearsMatches()
-        Dim f As frmMain = Load1(Ui.Main(), Books.Make("two.xls", {"Name,Amount", "Ann,1"}, {"Code,City,Zip", "A,Rome,1", "B,Oslo,2"}))
+        Dim f As frmMain = Books.Load1(Ui.Main(), Books.Make("two.xls", {"Name,Amount", "Ann,1"}, {"Code,City,Zip", "A,Rome,1", "B,Oslo,2"}))
         f.cbxValues.Items.Add("Ann")
         f.rbMatched.Checked = True
         f.AxSpreadsheet1.Worksheets(2).Activate()
@@ -58,7 +51,7 @@ Public Class WorkbookTests
     <Fact>
     Public Sub EditMarksUnsavedAndSaveKeepsTheFormat()
         Dim file As String = Books.Make("save.xls", {"Name,Amount", "Ann,10"})
-        Dim f As frmMain = Load1(Ui.Main(), file)
+        Dim f As frmMain = Books.Load1(Ui.Main(), file)
         f.AxSpreadsheet1.ActiveSheet.Cells(2, 2).Value = "25"
         Ui.Answer = DialogResult.No
         f.Close()

@@ -44,6 +44,9 @@ Public Class SheetTests
         Assert.Equal("30", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlNone
         Assert.Equal("", f.lResult1.Text)
+        f.cbxTotal1.SelectedIndex = mdlCommon.xlAvg
+        ws.Range(ws.Cells(2, 1), ws.Cells(3, 1)).Select()
+        Assert.Equal("#Div 0", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlSum
         ws.Cells(2, 2).Select()
         Assert.Equal("", f.lResult1.Text)

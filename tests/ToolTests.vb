@@ -49,6 +49,10 @@ Public Class ToolTests
         p.bBuild.PerformClick()
         Assert.Contains("Invalid Numeric Value", Ui.Messages.Last())
         p.tc1.SelectedIndex = 0
+        p.rbIgnore.Checked = True
+        p.bBuild.PerformClick()
+        Assert.Equal("B|0|N/A|N/A|N/A|Reference Not Found", Row(p.AxSpreadsheet1.ActiveSheet, 3))
+        p.tc1.SelectedIndex = 0
         p.cbxFilter1.SelectedIndex = 0
         p.lbValues1.SetItemChecked(p.lbValues1.Items.IndexOf("B"), False)
         p.cbxFunction.SelectedIndex = 1

@@ -128,12 +128,6 @@ Namespace Excel
         Public Property FullName As String
         Public Property FileFormat As Integer
 
-        Public ReadOnly Property Worksheets As Sheets
-            Get
-                Return Book.Worksheets
-            End Get
-        End Property
-
         Public Sub Save()
             SaveAs(FullName, FileFormat)
         End Sub

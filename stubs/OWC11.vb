@@ -8,11 +8,9 @@ Namespace OWC11
 
     Public Enum SheetExportActionEnum
         ssExportActionNone = 0
-        ssExportActionOpenInExcel = 1
     End Enum
 
     Public Enum SheetExportFormat
-        ssExportHTML = 0
         ssExportXMLSpreadsheet = 1
     End Enum
 
@@ -135,12 +133,6 @@ Namespace OWC11
         Friend Sub New(ByVal b As Workbook, ByVal sName As String)
             Book = b : Name = sName
         End Sub
-
-        Public ReadOnly Property Parent As Workbook
-            Get
-                Return Book
-            End Get
-        End Property
 
         Public Sub Activate()
             Book.Activate(Me)

@@ -50,10 +50,11 @@ Public Class WorkbookTests
 
     <Fact>
     Public Sub EditMarksUnsavedAndSaveKeepsTheFormat()
-        Dim file As String = Books.Make("save.xls", {"Name,Amount", "Ann,10"})
-        Dim f As frmMain = Books.Load1(Ui.Main(), file)
-        f.AxSpreadsheet1.ActiveSheet.Cells(2, 2).Value = "25"
+        Dim file As String = Books.Make("save.xls", {"Name,Amount,Code", "Ann,10,'007"})
+        Dim f As frmMain = Ui.Main()
         Ui.Answer = DialogResult.No
+        Books.Load1(f, file)
+        f.AxSpreadsheet1.ActiveSheet.Cells(2, 2).Value = "25"
         f.Close()
         Assert.True(f.Visible)
         Assert.Contains("Continue without saving it?", Ui.Messages.Last())
@@ -62,10 +63,23 @@ Public Class WorkbookTests
         Assert.Equal("The workbook has been saved", Ui.Messages.Last())
         Using fs As New FileStream(file, FileMode.Open, FileAccess.Read)
             Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(fs)
+            Assert.Equal("Sheet1", wb.GetSheetName(0))
             Assert.Equal(25.0, wb.GetSheetAt(0).GetRow(1).GetCell(1).NumericCellValue)
+            Assert.Equal("007", wb.GetSheetAt(0).GetRow(1).GetCell(2).StringCellValue)
+            Assert.Equal("@", wb.GetSheetAt(0).GetRow(1).GetCell(2).CellStyle.GetDataFormatString())
+        End Using
+        Dim file2 As String = Books.Make("save.xlsx", {"Name", "Bob"})
+        Ui.OpenFile = file2
+        f.bLoad2.PerformClick()
+        f.AxSpreadsheet2.ActiveSheet.Cells(2, 1).Value = "Cy"
+        f.bSave2.PerformClick()
+        Using fs As New FileStream(file2, FileMode.Open, FileAccess.Read)
+            Assert.Equal("Cy", New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheetAt(0).GetRow(1).GetCell(0).StringCellValue)
         End Using
         Ui.Messages.Clear()
+        Assert.True(File.Exists(Path.ChangeExtension(file, ".xml")))
         f.Close()
         Assert.Empty(Ui.Messages)
+        Assert.False(File.Exists(Path.ChangeExtension(file, ".xml")) Or File.Exists(Path.ChangeExtension(file2, ".xml")))
     End Sub
 End Class

@@ -77,9 +77,9 @@ Public Class WorkbookTests
             Assert.Equal("Cy", New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheetAt(0).GetRow(1).GetCell(0).StringCellValue)
         End Using
         Ui.Messages.Clear()
-        Assert.True(File.Exists(Path.ChangeExtension(file, ".xml")))
+        Assert.True(IO.File.Exists(Path.ChangeExtension(file, ".xml")))
         f.Close()
         Assert.Empty(Ui.Messages)
-        Assert.False(File.Exists(Path.ChangeExtension(file, ".xml")) Or File.Exists(Path.ChangeExtension(file2, ".xml")))
+        Assert.False(IO.File.Exists(Path.ChangeExtension(file, ".xml")) Or IO.File.Exists(Path.ChangeExtension(file2, ".xml")))
     End Sub
 End Class

@@ -185,8 +185,8 @@ Public Class frmMain
     End Sub
 
     '----------------------------------------------------------
-    ' On Resize change panel sizes and shift the buttons
-    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    ' On Resize, and once the form is first shown, change panel sizes and shift the buttons
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, Me.Shown
         Panel1.Top = 84
         ' Both panels split the height left over after a 176-pixel allowance. For example, a form
         ' height of 508 gives (508 - 176) / 2 = 166 for each panel.

@@ -420,7 +420,7 @@ Public Class frmPivotWiz
             Dim bRes As Boolean = BuildGroups(Groups)
 
             Dim j As Integer = 1
-            Dim rc As CGroupRecord : bRes = True
+            Dim rc As CGroupRecord
             ProgressBar1.Maximum = Groups.Count : ProgressBar1.Value = 0
             Do While j <= Groups.Count And bRes = True
                 rc = Groups(j)

@@ -438,14 +438,6 @@ Module mdlCommon
             Exit Function
         End If
 
-        ' max and min are seeded from the first cell. If it cannot convert to a number, both start
-        ' at 0.
-        Try
-            max = xlCont.ActiveSheet.Cells.Item(row, col).Value
-            min = xlCont.ActiveSheet.Cells.Item(row, col).Value
-        Catch ex As Exception
-        End Try
-
         While row <= rowcount And w
             ' Hidden rows and columns are skipped, so the result covers only what the user sees.
             ' Cells whose value cannot convert to Double are dropped by the empty Catch and are
@@ -458,8 +450,8 @@ Module mdlCommon
                             tmp = xlCont.ActiveSheet.Cells.Item(row, col).Value
                             tot = tot + tmp
                             cnt = cnt + 1
-                            If tmp > max Then max = tmp
-                            If tmp < min Then min = tmp
+                            If cnt = 1 Or tmp > max Then max = tmp
+                            If cnt = 1 Or tmp < min Then min = tmp
                         Catch ex As Exception
                         End Try
                     End If

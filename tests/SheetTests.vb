@@ -31,17 +31,19 @@ Public Class SheetTests
 
     <Fact>
     Public Sub TotalsCoverTheVisibleNumbersUnderTheHeader()
-        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,10", "Bob,20", "Cy,30", "Dee,40"}, {"A", "1"})
+        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,50", "Bob,20", "Cy,30", "Dee,40"}, {"A", "1"})
         Dim ws As OWC11.Worksheet = f.AxSpreadsheet1.ActiveSheet
-        ws.Rows(5).Hidden = True
+        ws.Rows(2).Hidden = True
         ws.Range(ws.Cells(1, 1), ws.Cells(5, 2)).Select()
-        Assert.Equal("60", f.lResult1.Text)
+        Assert.Equal("90", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlAvg
-        Assert.Equal("20", f.lResult1.Text)
+        Assert.Equal("30", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlCount
         Assert.Equal(" 3", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlMax
-        Assert.Equal("30", f.lResult1.Text)
+        Assert.Equal("40", f.lResult1.Text)
+        f.cbxTotal1.SelectedIndex = mdlCommon.xlMin
+        Assert.Equal("20", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlNone
         Assert.Equal("", f.lResult1.Text)
         f.cbxTotal1.SelectedIndex = mdlCommon.xlAvg
@@ -104,9 +106,10 @@ Public Class SheetTests
     End Sub
 
     <Fact>
-    Public Sub PrintWritesTheVisibleRows()
-        Dim f As frmMain = Books.Both({"Name,Amount", "Ann,10", "Bob,20"}, {"A", "1"})
+    Public Sub PrintWritesTheVisibleRowsAndColumns()
+        Dim f As frmMain = Books.Both({"Name,Amount,Note", "Ann,10,x", "Bob,20,y"}, {"A", "1"})
         f.AxSpreadsheet1.ActiveSheet.Rows(2).Hidden = True
+        f.AxSpreadsheet1.ActiveSheet.Columns(3).Hidden = True
         Dim dir As String = Path.Combine(Environment.CurrentDirectory, "Printed")
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         f.bPrint1.PerformClick()

@@ -10,7 +10,7 @@ Public Class ToolTests
         Return String.Join("|", cells)
     End Function
 
-    Private Shared Sub Invoke(ByVal target As Control, ByVal method As String, ByVal arg As Object)
+    Friend Shared Sub Invoke(ByVal target As Control, ByVal method As String, ByVal arg As Object)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {arg})
     End Sub
 
@@ -48,6 +48,7 @@ Public Class ToolTests
         p.rbError.Checked = True
         p.bBuild.PerformClick()
         Assert.Contains("Invalid Numeric Value", Ui.Messages.Last())
+        Assert.Equal("", p.AxSpreadsheet1.ActiveSheet.Cells(2, 1).Text)
         p.tc1.SelectedIndex = 0
         p.rbIgnore.Checked = True
         p.bBuild.PerformClick()

@@ -410,6 +410,11 @@ Namespace AxOWC11
             Focus()
         End Sub
 
+        ''' <summary>A click on another control ends the edit as Enter does, leaving the focus there.</summary>
+        Private Sub Editor_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Editor.LostFocus
+            If Editor.Visible Then Editor.Visible = False : CType(Editor.Tag, Range).Value = Editor.Text
+        End Sub
+
         Private Sub Editor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Editor.KeyDown
             If e.KeyCode = Keys.Enter Then
                 CommitEdit() : e.SuppressKeyPress = True

@@ -132,9 +132,12 @@ Namespace Excel
             SaveAs(FullName, FileFormat)
         End Sub
 
-        ''' <summary>Writes the workbook as XML Spreadsheet (46), .xls (-4143) or .xlsx (51).</summary>
+        ''' <summary>Writes the workbook as XML Spreadsheet (46), .xls (-4143) or .xlsx (51); refuses any other format.</summary>
         Public Sub SaveAs(ByVal Filename As String, Optional ByVal FileFormat As Object = Nothing)
             Dim fmt As Integer = If(FileFormat Is Nothing, Me.FileFormat, CInt(FileFormat))
+            If fmt <> Application.xlXMLSpreadsheet AndAlso fmt <> Application.xlWorkbookNormal AndAlso fmt <> Application.xlOpenXMLWorkbook Then
+                Throw New ArgumentException("SaveAs method of Workbook class failed: file format " & fmt)
+            End If
             If fmt = Application.xlXMLSpreadsheet Then
                 XmlSpreadsheet.Write(Book, Filename)
             Else

@@ -203,7 +203,7 @@ Namespace OWC11
             End Get
         End Property
 
-        ''' <summary>Excel's PrintOut: the printer can't be had here, so the visible rows go, as
+        ''' <summary>Excel's PrintOut: the printer can't be had here, so the visible rows and columns go, as
         ''' tab-separated cell texts, into a new file in the folder Printed.</summary>
         Public Sub PrintOut()
             Dim dir As String = IO.Path.Combine(Environment.CurrentDirectory, "Printed")
@@ -214,7 +214,7 @@ Namespace OWC11
                 If Not IsRowHidden(r) Then
                     Dim parts As New List(Of String)
                     For c As Integer = 1 To used.Columns.Count
-                        parts.Add(CellText(GetCell(r, c, False)))
+                        If Not HiddenCols.Contains(c) Then parts.Add(CellText(GetCell(r, c, False)))
                     Next
                     sb.AppendLine(String.Join(vbTab, parts))
                 End If

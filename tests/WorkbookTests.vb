@@ -54,7 +54,9 @@ Public Class WorkbookTests
         Dim f As frmMain = Ui.Main()
         Ui.Answer = DialogResult.No
         Books.Load1(f, file)
-        f.AxSpreadsheet1.ActiveSheet.Cells(2, 2).Value = "25"
+        f.AxSpreadsheet1.ActiveSheet.Cells(2, 2).Select()
+        ToolTests.Invoke(f.AxSpreadsheet1, "OnKeyPress", New KeyPressEventArgs("9"c))
+        f.bSave1.Focus()
         f.Close()
         Assert.True(f.Visible)
         Assert.Contains("Continue without saving it?", Ui.Messages.Last())
@@ -64,7 +66,7 @@ Public Class WorkbookTests
         Using fs As New FileStream(file, FileMode.Open, FileAccess.Read)
             Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(fs)
             Assert.Equal("Sheet1", wb.GetSheetName(0))
-            Assert.Equal(25.0, wb.GetSheetAt(0).GetRow(1).GetCell(1).NumericCellValue)
+            Assert.Equal(9.0, wb.GetSheetAt(0).GetRow(1).GetCell(1).NumericCellValue)
             Assert.Equal("007", wb.GetSheetAt(0).GetRow(1).GetCell(2).StringCellValue)
             Assert.Equal("@", wb.GetSheetAt(0).GetRow(1).GetCell(2).CellStyle.GetDataFormatString())
         End Using
@@ -76,6 +78,13 @@ Public Class WorkbookTests
         Using fs As New FileStream(file2, FileMode.Open, FileAccess.Read)
             Assert.Equal("Cy", New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheetAt(0).GetRow(1).GetCell(0).StringCellValue)
         End Using
+        Dim bad As String = Path.Combine(Path.GetTempPath(), "recon-tests", "notabook.xls")
+        IO.File.WriteAllText(bad, "not a workbook")
+        Ui.OpenFile = bad
+        f.bLoad2.PerformClick()
+        f.bSave2.PerformClick()
+        Assert.StartsWith("Error saving file", Ui.Messages.Last())
+        Assert.Equal("not a workbook", IO.File.ReadAllText(bad))
         Ui.Messages.Clear()
         Assert.True(IO.File.Exists(Path.ChangeExtension(file, ".xml")))
         f.Close()

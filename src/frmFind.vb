@@ -26,12 +26,14 @@ Public Class frmFind
   End Sub
 
   Private Sub bNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bNext.Click
-    xlo.ActiveSheet.Cells.FindNext(xlo.ActiveCell).Select()
+    Dim found As Object = xlo.ActiveSheet.Cells.FindNext(xlo.ActiveCell)
+    If found IsNot Nothing Then found.Select()
     My.Forms.frmMain.Activate()
   End Sub
 
   Private Sub bPrev_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bPrev.Click
-    xlo.ActiveSheet.Cells.FindPrevious(xlo.ActiveCell).Select()
+    Dim found As Object = xlo.ActiveSheet.Cells.FindPrevious(xlo.ActiveCell)
+    If found IsNot Nothing Then found.Select()
     My.Forms.frmMain.Activate()
   End Sub
 End Class

@@ -252,6 +252,7 @@ Public Class frmMain
             Else
                 MsgBox("Error opening file:" & vbCrLf & xlFileName1)
                 lRows1.Text = ""
+                XMLFileName1 = ""
             End If
             bFromLoad1 = False
         End If
@@ -282,6 +283,7 @@ Public Class frmMain
             Else
                 MsgBox("Error opening file:" & vbCrLf & xlFileName2)
                 lRows2.Text = ""
+                XMLFileName2 = ""
             End If
             bFromLoad2 = False
         End If

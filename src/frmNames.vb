@@ -33,7 +33,7 @@ Public Class frmNames
     Private Function BuildValuesToUpdate(ByVal dbg As DataGridView, ByRef Vals As String(,)) As Integer
         Dim iCount As Integer = 0
         For iRow As Integer = 0 To dbg.RowCount - 1
-            If (Not String.IsNullOrEmpty(dbg.Rows(iRow).Cells(2).Value.Trim())) Then
+            If (Not String.IsNullOrEmpty(dbg.Rows(iRow).Cells(2).Value.ToString().Trim())) Then
                 ' There is a value to replace
                 Vals(iCount, 0) = dbg.Rows(iRow).Cells(1).Value.Trim().ToUpper()
                 Vals(iCount, 1) = dbg.Rows(iRow).Cells(2).Value.Trim()
@@ -114,9 +114,10 @@ Public Class frmNames
         dbg2.Columns(1).Width = i
         dbg2.Columns(2).Width = i
 
-        ' Fails when grid 1 has no current row, and the text is then left unchanged.
+        ' Only an empty box is filled. Fails when grid 1 has no current row, and the text is then
+        ' left unchanged.
         Try
-            tMainValue.Text = dbg1.CurrentRow.Cells(1).Value
+            If tMainValue.Text = "" Then tMainValue.Text = dbg1.CurrentRow.Cells(1).Value
         Catch ex As Exception
         End Try
     End Sub
@@ -173,7 +174,7 @@ Public Class frmNames
         Dim iColIndex As Integer = cbxCol2.SelectedIndex + 1
         Dim iRowCount As Integer = xls2.ActiveSheet.UsedRange.Rows.Count
 
-        If iColIndex < 0 Or iRowCount < 2 Then Exit Sub
+        If iColIndex < 1 Or iRowCount < 2 Then Exit Sub
 
         ProgressBar1.Maximum = iRowCount
         ProgressBar1.Visible = True

@@ -185,7 +185,7 @@ Public Class frmPivotWiz
             .Cells(1, 1).Value = tGroupTitle1.Text
             .Columns(2).ColumnWidth = xls1.ActiveSheet.Columns(cbxValue1.SelectedIndex + 1).ColumnWidth
             .Cells(1, 2).Value = tValueTitle1.Text
-            .Columns(3).ColumnWidth = xls1.ActiveSheet.Columns(cbxValue2.SelectedIndex + 1).ColumnWidth
+            .Columns(3).ColumnWidth = xls2.ActiveSheet.Columns(cbxValue2.SelectedIndex + 1).ColumnWidth
             .Cells(1, 3).Value = tValueTitle2.Text
 
             r = 4
@@ -431,8 +431,8 @@ Public Class frmPivotWiz
                 If bRes And (rc.flag = 2 Or rc.flag = 3) Then Total2 = rc.tot2
                 If bRes Then
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 1).Value = rc.name
-                    If rc.flag = 1 Or rc.flag = 3 Then s1 = IIf(bAggFunction, String.Format(Total1, "0.##"), String.Format(Total1, "#"))
-                    If rc.flag = 2 Or rc.flag = 3 Then s2 = IIf(bAggFunction, String.Format(Total2, "0.##"), String.Format(Total2, "#"))
+                    If rc.flag = 1 Or rc.flag = 3 Then s1 = IIf(bAggFunction, Format(Total1, "0.##"), String.Format(Total1, "#"))
+                    If rc.flag = 2 Or rc.flag = 3 Then s2 = IIf(bAggFunction, Format(Total2, "0.##"), String.Format(Total2, "#"))
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 2).HorizontalAlignment = -4152
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 3).HorizontalAlignment = -4152
 
@@ -443,7 +443,7 @@ Public Class frmPivotWiz
                     If flDifference.Checked Then
                         AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).HorizontalAlignment = -4152
                         If rc.flag = 3 Then
-                            AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = IIf(bAggFunction, String.Format(Total2 - Total1, "0.##"), String.Format(Total2 - Total1, "#"))
+                            AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = IIf(bAggFunction, Format(Total2 - Total1, "0.##"), String.Format(Total2 - Total1, "#"))
                         Else
                             AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = "N/A"
                         End If
@@ -454,7 +454,7 @@ Public Class frmPivotWiz
                         ' This is skipped when Total1 is 0, to avoid dividing by zero. Example:
                         ' 150 against 200 gives 75%.
                         If rc.flag = 3 And Total1 <> 0 Then
-                            AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = String.Format(Total2 / Total1 * 100, "0.##") & "%"
+                            AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = Format(Total2 / Total1 * 100, "0.##") & "%"
                         Else
                             AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = "N/A"
                         End If

@@ -464,16 +464,16 @@ Module mdlCommon
 
         Select Case op
             Case xlSum
-                CalculateTotal = String.Format(CStr(tot), "#.##")
+                CalculateTotal = Format(tot, "0.##")
             Case xlAvg
-                CalculateTotal = IIf(cnt > 0, String.Format(CStr(tot / cnt), "#.##"), "#Div 0")
+                CalculateTotal = IIf(cnt > 0, Format(tot / cnt, "0.##"), "#Div 0")
             Case xlCount
                 ' Str keeps a leading space for the sign, e.g. 5 gives " 5".
                 CalculateTotal = Str(cnt)
             Case xlMax
-                CalculateTotal = String.Format(CStr(max), "#.##")
+                CalculateTotal = Format(max, "0.##")
             Case xlMin
-                CalculateTotal = String.Format(CStr(min), "#.##")
+                CalculateTotal = Format(min, "0.##")
         End Select
         Return CalculateTotal
     End Function
@@ -523,6 +523,7 @@ Module mdlCommon
         Try
             xlObj.Export(xlTempFile, OWC11.SheetExportActionEnum.ssExportActionNone, OWC11.SheetExportFormat.ssExportXMLSpreadsheet)
         Catch ex As Exception
+            MsgBox(ex.Message)
             Exit Sub
         End Try
 
@@ -533,23 +534,28 @@ Module mdlCommon
             Exit Sub
         End Try
 
-        new_xls.Workbooks.Open(xlTempFile)
+        Try
+            new_xls.Workbooks.Open(xlTempFile)
 
-        new_xls.Worksheets(xlObj.ActiveSheet().Name()).Activate()
+            new_xls.Worksheets(xlObj.ActiveSheet().Name()).Activate()
 
-        ' Hidden rows are copied across by row number so the printout matches the rows visible in
-        ' the control.
-        For i = 1 To xlObj.ActiveSheet.UsedRange().Rows().Count()
-            If xlObj.Rows.Item(i).Hidden Then
-                new_xls.ActiveSheet.Rows(i).Hidden = True
-            End If
-        Next i
-        new_xls.ActiveSheet().PrintOut()
-        ' Alerts are turned off before Quit so the unsaved workbook does not raise a prompt.
-        new_xls.DisplayAlerts = False
-        new_xls.Quit()
+            ' Hidden rows are copied across by row number so the printout matches the rows visible in
+            ' the control.
+            For i = 1 To xlObj.ActiveSheet.UsedRange().Rows().Count()
+                If xlObj.Rows.Item(i).Hidden Then
+                    new_xls.ActiveSheet.Rows(i).Hidden = True
+                End If
+            Next i
+            new_xls.ActiveSheet().PrintOut()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            ' Alerts are turned off before Quit so the unsaved workbook does not raise a prompt.
+            new_xls.DisplayAlerts = False
+            new_xls.Quit()
 
-        new_xls = Nothing
+            new_xls = Nothing
+        End Try
 
     End Sub
 

@@ -179,14 +179,16 @@ Module mdlString
         If StrCompare >= 0 Then Exit Function
 
 
-        ' A name made only of stop words normalizes to "". Since "" is contained in any string, it
-        ' rates 3 or 4 here.
+        ' A name made only of stop words normalizes to "", which rates different from any name
+        ' that does not also normalize to "".
         S1Upper = StrNormalize(S1Upper)
         S2Upper = StrNormalize(S2Upper)
 
         If S1Upper = S2Upper Then
             '3 = Normalized Equal
             StrCompare = cmpEqualNorm
+        ElseIf S1Upper = "" Or S2Upper = "" Then
+            StrCompare = cmpDifferent
         ElseIf S2Upper.Contains(S1Upper) Then
             '4 = Got normalized  S1 In Normalized S2
             StrCompare = cmp1In2Norm

@@ -103,6 +103,12 @@ Public Class SheetTests
         find.tWhat.Text = "o"
         find.bFind.PerformClick()
         Assert.Equal({4, 2}, {f.AxSpreadsheet1.ActiveCell.Row, f.AxSpreadsheet1.ActiveCell.Column})
+        For Each c As OWC11.Range In {ws.Cells(1, 2), ws.Cells(2, 2), ws.Cells(3, 1), ws.Cells(4, 2)}
+            c.Value = "x"
+        Next
+        find.bNext.PerformClick()
+        find.bPrev.PerformClick()
+        Assert.Equal({4, 2}, {f.AxSpreadsheet1.ActiveCell.Row, f.AxSpreadsheet1.ActiveCell.Column})
     End Sub
 
     <Fact>
@@ -115,6 +121,11 @@ Public Class SheetTests
         f.bPrint1.PerformClick()
         Assert.Equal("Name" & vbTab & "Amount" & vbCrLf.Substring(1) & "Bob" & vbTab & "20",
                      File.ReadAllText(Directory.GetFiles(dir).Single()).Replace(vbCr, "").Trim())
+        Directory.Delete(dir, True)
+        File.WriteAllText(dir, "")
+        f.bPrint1.PerformClick()
+        File.Delete(dir)
+        Assert.Contains("Printed", Ui.Messages.Single())
     End Sub
 
     <Fact>

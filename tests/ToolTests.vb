@@ -85,10 +85,14 @@ Public Class ToolTests
         n.bFind.PerformClick()
         Assert.Equal({"SMITH LTD.", "Mr Smith"}, n.dbg2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
         n.bSetEtalon1.PerformClick()
+        Assert.Equal("Smith Ltd", n.tMainValue.Text)
+        n.tMainValue.Text = "Smith Limited"
+        Invoke(n, "OnPaint", New PaintEventArgs(n.CreateGraphics(), n.ClientRectangle))
         n.dbg2.CurrentCell = n.dbg2.Rows(0).Cells(1)
         n.Button2.PerformClick()
+        n.dbg2.Rows(1).Cells(2).Value = DBNull.Value
         n.bUpdate2.PerformClick()
-        Assert.Equal("Smith Ltd", f.AxSpreadsheet2.ActiveSheet.Cells(2, 1).Text)
+        Assert.Equal("Smith Limited", f.AxSpreadsheet2.ActiveSheet.Cells(2, 1).Text)
         Assert.Equal("Mr Smith", f.AxSpreadsheet2.ActiveSheet.Cells(3, 1).Text)
         n.bUpdate1.PerformClick()
         Assert.Equal("No data to update", Ui.Messages.Last())

@@ -70,7 +70,7 @@ Public Class WorkbookTests
             Assert.Equal("007", wb.GetSheetAt(0).GetRow(1).GetCell(2).StringCellValue)
             Assert.Equal("@", wb.GetSheetAt(0).GetRow(1).GetCell(2).CellStyle.GetDataFormatString())
         End Using
-        Dim file2 As String = Books.Make("save.xlsx", {"Name", "Bob"})
+        Dim file2 As String = Books.Make("save2.xlsx", {"Name", "Bob"})
         Ui.OpenFile = file2
         f.bLoad2.PerformClick()
         f.AxSpreadsheet2.ActiveSheet.Cells(2, 1).Value = "Cy"
@@ -85,6 +85,7 @@ Public Class WorkbookTests
         f.bSave2.PerformClick()
         Assert.StartsWith("Error saving file", Ui.Messages.Last())
         Assert.Equal("not a workbook", IO.File.ReadAllText(bad))
+        Assert.False(IO.File.Exists(Path.ChangeExtension(file2, ".xml")))
         Ui.Messages.Clear()
         Assert.True(IO.File.Exists(Path.ChangeExtension(file, ".xml")))
         f.Close()

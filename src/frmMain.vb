@@ -187,31 +187,31 @@ Public Class frmMain
     '----------------------------------------------------------
     ' On Resize, and once the form is first shown, change panel sizes and shift the buttons
     Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize, Me.Shown
-        Panel1.Top = 84
+        Panel1.Top = Panel1Top
         ' Both panels split the height left over after a 176-pixel allowance. For example, a form
         ' height of 508 gives (508 - 176) / 2 = 166 for each panel.
-        Panel1.Height = (Me.Height - 176) / 2
+        Panel1.Height = (Me.Height - HSubtr) / 2
         ' The spreadsheet control stays 4 pixels shorter than its panel.
-        AxSpreadsheet1.Height = Panel1.Height - 4
-        bLoad1.Top = Panel1.Top - 28
-        bSave1.Top = Panel1.Top - 28
-        bHideShow1.Top = Panel1.Top - 28
-        bPrint1.Top = Panel1.Top - 28
-        bMail1.Top = Panel1.Top - 28
+        AxSpreadsheet1.Height = Panel1.Height - DAx
+        bLoad1.Top = Panel1.Top - BtnDiff
+        bSave1.Top = Panel1.Top - BtnDiff
+        bHideShow1.Top = Panel1.Top - BtnDiff
+        bPrint1.Top = Panel1.Top - BtnDiff
+        bMail1.Top = Panel1.Top - BtnDiff
         lRows1.Top = bLoad1.Top + 13
         cbxTotal1.Top = Panel1.Top + Panel1.Height + 4
         lResult1.Top = Panel1.Top + Panel1.Height + 7
 
         ' The 32-pixel gap leaves room for the total combo and result label placed 4 and 7 pixels
         ' below Panel1.
-        Panel2.Top = Panel1.Top + Panel1.Height + 32
+        Panel2.Top = Panel1.Top + Panel1.Height + HInner
         Panel2.Height = Panel1.Height
         AxSpreadsheet2.Height = AxSpreadsheet1.Height
-        bLoad2.Top = Panel2.Top - 28
-        bSave2.Top = Panel2.Top - 28
-        bHideShow2.Top = Panel2.Top - 28
-        bPrint2.Top = Panel2.Top - 28
-        bMail2.Top = Panel2.Top - 28
+        bLoad2.Top = Panel2.Top - BtnDiff
+        bSave2.Top = Panel2.Top - BtnDiff
+        bHideShow2.Top = Panel2.Top - BtnDiff
+        bPrint2.Top = Panel2.Top - BtnDiff
+        bMail2.Top = Panel2.Top - BtnDiff
         lRows2.Top = bLoad2.Top + 13
         cbxTotal2.Top = Panel2.Top + Panel2.Height + 4
         lResult2.Top = Panel2.Top + Panel2.Height + 7
@@ -397,7 +397,7 @@ Public Class frmMain
             If cbxValues.FindStringExact(CurText) = -1 Then                   ' Check if CurText already in the list 
                 ' The search range begins at row 2 of the searched column, so its header is never
                 ' matched.
-                CurCell = pCells1.Find(CurText, xlWD.ActiveSheet.Cells(2, ColIdx2), , 1, 1, XlSearchDirection.xlNext, False)  ' Find first match
+                CurCell = pCells1.Find(CurText, xlWD.ActiveSheet.Cells(2, ColIdx2), , xlWhole, xlByRows, XlSearchDirection.xlNext, False)  ' Find first match
                 If Not CurCell Is Nothing Then cbxValues.Items.Add(CurText)  ' Add Current Value to the list of matched cells
             End If
         Next
@@ -502,13 +502,12 @@ Public Class frmMain
 
 #End Region
 #Region "Events and all"
-    ' 10006 = xlCommandDelete
     Private Sub AxSpreadsheet1_CommandBeforeExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandBeforeExecuteEvent) Handles AxSpreadsheet1.CommandBeforeExecute
         Dim CurRow As Long
         Dim sou As Boolean
         Dim R As OWC11.Range
         ' Restrict Row Deletion for hidden rows only
-        If e.command <> 10006 Then Exit Sub
+        If e.command <> xlCommandDeleteRow Then Exit Sub
         ' The built-in delete is cancelled and done by hand below. Only selected rows that are not
         ' hidden are deleted.
         e.cancel.Value = True
@@ -530,7 +529,7 @@ Public Class frmMain
     Private Sub AxSpreadsheet1_KeyUpEvent(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyUpEvent) Handles AxSpreadsheet1.KeyUpEvent
         ' Ctrl (shift mask 2) together with F alone opens the find form, seeded with the value of
         ' the active cell.
-        If e.shift = 2 And e.keyCode = 70 Then
+        If e.shift = 2 And e.keyCode = Keys.F Then
             frmFind.xlo = AxSpreadsheet1
             frmFind.What = AxSpreadsheet1.ActiveCell.Value
             frmFind.Show()
@@ -575,13 +574,12 @@ Public Class frmMain
         xlChanged1 = True
     End Sub
 
-    ' 10006 = xlCommandDelete
     Private Sub AxSpreadsheet2_CommandBeforeExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandBeforeExecuteEvent) Handles AxSpreadsheet2.CommandBeforeExecute
         Dim CurRow As Long
         Dim sou As Boolean
         Dim R As OWC11.Range
         ' Restrict Row Deletion for hidden rows only
-        If e.command <> 10006 Then Exit Sub
+        If e.command <> xlCommandDeleteRow Then Exit Sub
         e.cancel.Value = True
         sou = AxSpreadsheet2.ScreenUpdating
         AxSpreadsheet2.ScreenUpdating = False
@@ -598,7 +596,7 @@ Public Class frmMain
     End Sub
 
     Private Sub AxSpreadsheet2_KeyUpEvent(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyUpEvent) Handles AxSpreadsheet2.KeyUpEvent
-        If e.shift = 2 And e.keyCode = 70 Then
+        If e.shift = 2 And e.keyCode = Keys.F Then
             frmFind.xlo = AxSpreadsheet2
             frmFind.What = AxSpreadsheet2.ActiveCell.Value
             frmFind.Show()

@@ -185,9 +185,9 @@ Public Class frmNames
             ProgressBar1.Value = i
             If Not xls2.ActiveSheet.Rows(i).Hidden Then
                 s = xls2.ActiveSheet.Cells(i, iColIndex).Text
-                ' Only values scoring below 7 are kept, so a score of 6 is listed and 7 is not.
-                ' Trimmed duplicates are added once.
-                If (StrCompare(sWhat, s) < 7 AndAlso Not (InList2(s))) Then
+                ' Only values scoring below cmpDifferent are kept, so cmpNear is listed and
+                ' cmpDifferent is not. Trimmed duplicates are added once.
+                If (StrCompare(sWhat, s) < cmpDifferent AndAlso Not (InList2(s))) Then
                     Dim dr As DataRow = rs2.Rows.Add
                     dr(0) = iGroupID
                     dr(1) = s

@@ -433,15 +433,15 @@ Public Class frmPivotWiz
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 1).Value = rc.name
                     If rc.flag = 1 Or rc.flag = 3 Then s1 = IIf(bAggFunction, Format(Total1, "0.##"), String.Format(Total1, "#"))
                     If rc.flag = 2 Or rc.flag = 3 Then s2 = IIf(bAggFunction, Format(Total2, "0.##"), String.Format(Total2, "#"))
-                    AxSpreadsheet1.ActiveSheet.Cells(j + 1, 2).HorizontalAlignment = -4152
-                    AxSpreadsheet1.ActiveSheet.Cells(j + 1, 3).HorizontalAlignment = -4152
+                    AxSpreadsheet1.ActiveSheet.Cells(j + 1, 2).HorizontalAlignment = xlRight
+                    AxSpreadsheet1.ActiveSheet.Cells(j + 1, 3).HorizontalAlignment = xlRight
 
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 2).Value = s1
                     AxSpreadsheet1.ActiveSheet.Cells(j + 1, 3).Value = s2
 
                     Dim iCol As Integer = 4
                     If flDifference.Checked Then
-                        AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).HorizontalAlignment = -4152
+                        AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).HorizontalAlignment = xlRight
                         If rc.flag = 3 Then
                             AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).Value = IIf(bAggFunction, Format(Total2 - Total1, "0.##"), String.Format(Total2 - Total1, "#"))
                         Else
@@ -450,7 +450,7 @@ Public Class frmPivotWiz
                         iCol += 1
                     End If
                     If flPercentage.Checked Then
-                        AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).HorizontalAlignment = -4152
+                        AxSpreadsheet1.ActiveSheet.Cells(j + 1, iCol).HorizontalAlignment = xlRight
                         ' This is skipped when Total1 is 0, to avoid dividing by zero. Example:
                         ' 150 against 200 gives 75%.
                         If rc.flag = 3 And Total1 <> 0 Then
@@ -512,7 +512,7 @@ Public Class frmPivotWiz
             tmp = fs & ds & ".xml"
 
             DeleteFileName(dlgSave.FileName) : DeleteFileName(tmp)
-            If SaveExcelWorkbook(AxSpreadsheet1, tmp, dlgSave.FileName, -4143) Then
+            If SaveExcelWorkbook(AxSpreadsheet1, tmp, dlgSave.FileName, xlWorkbookNormal) Then
                 MsgBox("The workbook has been saved")
             Else
                 MsgBox("Error saving file" & vbCrLf & dlgSave.FileName)
@@ -621,7 +621,7 @@ Public Class frmPivotWiz
 
 
     Private Sub AxSpreadsheet1_KeyUpEvent(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyUpEvent) Handles AxSpreadsheet1.KeyUpEvent
-        If e.shift = 2 And e.keyCode = 70 Then 'ctrl + f
+        If e.shift = 2 And e.keyCode = Keys.F Then 'ctrl + f
             frmFind.xlo = AxSpreadsheet1 : frmFind.What = AxSpreadsheet1.ActiveCell.Text
             frmFind.Show()
         End If

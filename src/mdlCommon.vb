@@ -639,7 +639,7 @@ Module mdlCommon
 
         ' The search starts after the active cell, by rows and forwards. Selecting the hit makes
         ' the next call continue past it.
-        ret = xlObj.ActiveSheet.Cells.Find(What, xlObj.ActiveCell, , IIf(bPartial, 2, 1), 1, 1, Not IgnoreCase)
+        ret = xlObj.ActiveSheet.Cells.Find(What, xlObj.ActiveCell, , IIf(bPartial, xlPart, xlWhole), xlByRows, xlNext, Not IgnoreCase)
         If ret Is Nothing Then
             FindValueEmbedded = False
         Else

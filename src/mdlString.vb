@@ -155,12 +155,12 @@ Module mdlString
         'First check empty strings after uppercase
         If S1Upper = "" Then
             If S2Upper = "" Then
-                StrCompare = 0
-            Else : StrCompare = 7
+                StrCompare = cmpEqual
+            Else : StrCompare = cmpDifferent
 
             End If
         ElseIf S2Upper = "" Then
-            StrCompare = 7
+            StrCompare = cmpDifferent
         End If
         If StrCompare >= 0 Then Exit Function
 

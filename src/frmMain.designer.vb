@@ -62,7 +62,7 @@ Partial Class frmMain
         Me.AxMsg1 = New AxMSMAPI.AxMAPIMessages
         Me.bCalc1 = New System.Windows.Forms.Button
         Me.AxSession1 = New AxMSMAPI.AxMAPISession
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.bPivot = New System.Windows.Forms.Button
         Me.bNames = New System.Windows.Forms.Button
         Me.Panel1.SuspendLayout()
         CType(Me.AxSpreadsheet1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -535,17 +535,17 @@ Partial Class frmMain
         Me.AxSession1.Size = New System.Drawing.Size(38, 38)
         Me.AxSession1.TabIndex = 39
         '
-        'Button1
+        'bPivot
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.Button1.Location = New System.Drawing.Point(673, 440)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(123, 23)
-        Me.Button1.TabIndex = 40
-        Me.Button1.Text = "Pivot Table Builder"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.bPivot.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.bPivot.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.bPivot.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.bPivot.Location = New System.Drawing.Point(673, 440)
+        Me.bPivot.Name = "bPivot"
+        Me.bPivot.Size = New System.Drawing.Size(123, 23)
+        Me.bPivot.TabIndex = 40
+        Me.bPivot.Text = "Pivot Table Builder"
+        Me.bPivot.UseVisualStyleBackColor = True
         '
         'bNames
         '
@@ -565,7 +565,7 @@ Partial Class frmMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(804, 468)
         Me.Controls.Add(Me.bNames)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.bPivot)
         Me.Controls.Add(Me.AxSession1)
         Me.Controls.Add(Me.AxMsg1)
         Me.Controls.Add(Me.bMail2)
@@ -654,7 +654,7 @@ Partial Class frmMain
     Friend WithEvents bMail1 As System.Windows.Forms.Button
     Friend WithEvents AxMsg1 As AxMSMAPI.AxMAPIMessages
     Friend WithEvents AxSession1 As AxMSMAPI.AxMAPISession
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents bPivot As System.Windows.Forms.Button
     Friend WithEvents bNames As System.Windows.Forms.Button
 
 End Class

@@ -349,10 +349,10 @@ Public Class frmMain
 
         Dim ColIdx1, ColIdx2 As Integer                                      ' Column index of selected Col1 and Col2
         Dim xlWS, xlWD As AxSpreadsheet                                      ' POinters to Spreadsheets
-        Dim pCells1 As Object                                                ' Pointer to the range of cells in Column index =1
+        Dim pSearchCells As Object                                           ' Pointer to the cells of the searched column
         Dim RowCount1, RowCount2, i As Integer
         Dim CurText As String
-        Dim CurVal, CurCell As Object
+        Dim CurCell As Object
         ' The sheet with fewer used rows is scanned and the other is searched. On a tie, sheet 1
         ' is scanned. The column indexes are swapped to follow the sheets.
         If AxSpreadsheet1.ActiveSheet.UsedRange.Rows.Count <= AxSpreadsheet2.ActiveSheet.UsedRange.Rows.Count Then
@@ -385,19 +385,18 @@ Public Class frmMain
         xlWD.ScreenUpdating = False
 
         ' Fill Collection Pf Matching Records
-        pCells1 = xlWD.ActiveSheet.Range(xlWD.ActiveSheet.Cells(2, ColIdx2), xlWD.ActiveSheet.Cells(RowCount2, ColIdx2))  ' Set pointer to Column index 1 range
+        pSearchCells = xlWD.ActiveSheet.Range(xlWD.ActiveSheet.Cells(2, ColIdx2), xlWD.ActiveSheet.Cells(RowCount2, ColIdx2))  ' Set pointer to the searched column
         ' Row 1 holds the column headers, so data starts at row 2.
         For i = 2 To RowCount1
             pb.Value = i                                                     ' Move Progress Bar
             CurText = xlWS.ActiveSheet.Cells(i, ColIdx1).Text.Trim          ' Get Current Text
-            If String.IsNullOrEmpty(CurText) Then CurVal = ""                ' Get Current Value
             If String.IsNullOrEmpty(CurText) Then CurText = ""               ' Get Current Text
             ' A text already in the list is not searched again, so duplicate values in the scanned
             ' column cost one Find in total.
             If cbxValues.FindStringExact(CurText) = -1 Then                   ' Check if CurText already in the list 
                 ' The search range begins at row 2 of the searched column, so its header is never
                 ' matched.
-                CurCell = pCells1.Find(CurText, xlWD.ActiveSheet.Cells(2, ColIdx2), , xlWhole, xlByRows, XlSearchDirection.xlNext, False)  ' Find first match
+                CurCell = pSearchCells.Find(CurText, xlWD.ActiveSheet.Cells(2, ColIdx2), , xlWhole, xlByRows, XlSearchDirection.xlNext, False)  ' Find first match
                 If Not CurCell Is Nothing Then cbxValues.Items.Add(CurText)  ' Add Current Value to the list of matched cells
             End If
         Next
@@ -733,7 +732,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub bPivot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bPivot.Click
         ' The Pivot Table Builder and the Names Matching Tool are never open together. Both
         ' require columns loaded on both sheets.
         If frmPivotWiz.Visible Then
@@ -768,7 +767,7 @@ Public Class frmMain
 
 
     Private Sub bNames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bNames.Click
-        ' This is the mirror of Button1_Click: the two tools exclude each other, and both sheets
+        ' This is the mirror of bPivot_Click: the two tools exclude each other, and both sheets
         ' need columns.
         If frmPivotWiz.Visible Then
             MsgBox("Close the Pivot Table Builder before using the Names Matching Tool")

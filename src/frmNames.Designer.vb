@@ -33,8 +33,8 @@ Partial Class frmNames
         Me.bFind = New System.Windows.Forms.Button
         Me.bUpdate1 = New System.Windows.Forms.Button
         Me.bSetEtalon1 = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.bReplace1 = New System.Windows.Forms.Button
+        Me.bReplace2 = New System.Windows.Forms.Button
         Me.bSetEtalon2 = New System.Windows.Forms.Button
         Me.bUpdate2 = New System.Windows.Forms.Button
         CType(Me.dbg2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -170,27 +170,27 @@ Partial Class frmNames
         Me.bSetEtalon1.Text = "Set as Etalon"
         Me.bSetEtalon1.UseVisualStyleBackColor = True
         '
-        'Button1
+        'bReplace1
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button1.Location = New System.Drawing.Point(637, 119)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(123, 25)
-        Me.Button1.TabIndex = 32
-        Me.Button1.Text = "Replace with Etalon"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.bReplace1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.bReplace1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.bReplace1.Location = New System.Drawing.Point(637, 119)
+        Me.bReplace1.Name = "bReplace1"
+        Me.bReplace1.Size = New System.Drawing.Size(123, 25)
+        Me.bReplace1.TabIndex = 32
+        Me.bReplace1.Text = "Replace with Etalon"
+        Me.bReplace1.UseVisualStyleBackColor = True
         '
-        'Button2
+        'bReplace2
         '
-        Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.Button2.Location = New System.Drawing.Point(637, 301)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(123, 25)
-        Me.Button2.TabIndex = 36
-        Me.Button2.Text = "Replace with Etalon"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.bReplace2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.bReplace2.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.bReplace2.Location = New System.Drawing.Point(637, 301)
+        Me.bReplace2.Name = "bReplace2"
+        Me.bReplace2.Size = New System.Drawing.Size(123, 25)
+        Me.bReplace2.TabIndex = 36
+        Me.bReplace2.Text = "Replace with Etalon"
+        Me.bReplace2.UseVisualStyleBackColor = True
         '
         'bSetEtalon2
         '
@@ -219,10 +219,10 @@ Partial Class frmNames
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(772, 444)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.bReplace2)
         Me.Controls.Add(Me.bSetEtalon2)
         Me.Controls.Add(Me.bUpdate2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.bReplace1)
         Me.Controls.Add(Me.bSetEtalon1)
         Me.Controls.Add(Me.bUpdate1)
         Me.Controls.Add(Me.bFind)
@@ -256,8 +256,8 @@ Partial Class frmNames
     Friend WithEvents bFind As System.Windows.Forms.Button
     Friend WithEvents bUpdate1 As System.Windows.Forms.Button
     Friend WithEvents bSetEtalon1 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents bReplace1 As System.Windows.Forms.Button
+    Friend WithEvents bReplace2 As System.Windows.Forms.Button
     Friend WithEvents bSetEtalon2 As System.Windows.Forms.Button
     Friend WithEvents bUpdate2 As System.Windows.Forms.Button
 End Class

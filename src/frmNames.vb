@@ -213,7 +213,7 @@ Public Class frmNames
         tMainValue.Text = dbg1.CurrentRow.Cells(1).Value
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub bReplace1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bReplace1.Click
         If dbg1.CurrentRow Is Nothing Then Exit Sub
         dbg1.CurrentRow.Cells(2).Value = tMainValue.Text
     End Sub
@@ -243,7 +243,7 @@ Public Class frmNames
         tMainValue.Text = dbg2.CurrentRow.Cells(1).Value
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub bReplace2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bReplace2.Click
         If dbg2.CurrentRow Is Nothing Then Exit Sub
         dbg2.CurrentRow.Cells(2).Value = tMainValue.Text
     End Sub

@@ -22,7 +22,7 @@ Public Class frmPivotWiz
     End Sub
 
     Private Sub BuildValueLists()
-        Dim rc As CChecked, FName As String, i As Integer, j As Integer, c As String
+        Dim rc As CChecked, cText As String, i As Integer, j As Integer, c As String
         frmProgress.ProgressBar1.Value = 0
         ' There is one progress step per data cell, with the header row excluded. Example: 3
         ' columns over 11 used rows plus 2 columns over 6 used rows gives 3*10 + 2*5 = 40.
@@ -32,8 +32,8 @@ Public Class frmPivotWiz
         For k As Integer = 1 To FldCount1
             For i = 2 To xls1.ActiveSheet.UsedRange.Rows.Count
 
-                FName = xls1.ActiveSheet.Cells(i, k).Text
-                c = FName.Trim()
+                cText = xls1.ActiveSheet.Cells(i, k).Text
+                c = cText.Trim()
                 ' Blank cells get the key "<EMPTY>" so they can be stored and listed; ToInclude1
                 ' and ToInclude2 substitute the same text. Collection keys ignore case, so "abc"
                 ' and "ABC" share one entry, and the first one seen supplies val.
@@ -53,8 +53,8 @@ Public Class frmPivotWiz
         For k As Integer = 1 To FldCount2
             For j = 2 To xls2.ActiveSheet.UsedRange.Rows.Count
 
-                FName = xls2.ActiveSheet.Cells(j, k).Text
-                c = FName.Trim()
+                cText = xls2.ActiveSheet.Cells(j, k).Text
+                c = cText.Trim()
                 If c = "" Then c = "<EMPTY>"
                 If Not ValList2(k).Contains(c) Then
                     rc = New CChecked : rc.checked = True : rc.val = c
@@ -342,23 +342,23 @@ Public Class frmPivotWiz
 
     End Function
     Private Function CalcTotal(ByVal What1 As String, ByVal SheetNo As Integer, ByRef Res As Double) As Boolean
-        Dim i As Integer, GrCol As Integer, TotCol2 As Integer, Total As Double
+        Dim i As Integer, GrCol As Integer, TotCol As Integer, Total As Double
         Dim c As String, bToInclude As Boolean, Value1 As Double
         Dim xls As AxOWC11.AxSpreadsheet
 
         If SheetNo = 1 Then
             xls = xls1
-            TotCol2 = cbxValue1.SelectedIndex + 1
+            TotCol = cbxValue1.SelectedIndex + 1
             GrCol = cbxGroup1.SelectedIndex + 1
             i = xls1.ActiveSheet.UsedRange.Rows.Count
         Else
             xls = xls2
-            TotCol2 = cbxValue2.SelectedIndex + 1
+            TotCol = cbxValue2.SelectedIndex + 1
             GrCol = cbxGroup2.SelectedIndex + 1
             i = xls2.ActiveSheet.UsedRange.Rows.Count
         End If
 
-        Dim Value2 As String = IIf(What1 = "<EMPTY>", "", What1)
+        Dim What As String = IIf(What1 = "<EMPTY>", "", What1)
 
         Dim iCnt As Integer = 0
         Total = 0
@@ -378,9 +378,9 @@ Public Class frmPivotWiz
                 c = ""
             End If
             If c = "" Then c = "<EMPTY>"
-            If c = Value2 And bToInclude Then
+            If c = What And bToInclude Then
                 Try
-                    Value1 = xls.ActiveSheet.Cells(r, TotCol2).Value
+                    Value1 = xls.ActiveSheet.Cells(r, TotCol).Value
                 Catch ex As Exception
                     If rbError.Checked Then
                         CalcTotal = False
@@ -503,13 +503,13 @@ Public Class frmPivotWiz
     End Sub
 
     Private Sub bSave1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSave1.Click
-        Dim ds As String = "", fs As String = "", fn As String = "", tmp As String
+        Dim sName As String = "", sPath As String = "", sExt As String = "", tmp As String
 
         If dlgSave.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ParseFileName(dlgSave.FileName, fs, ds, fn)
+            ParseFileName(dlgSave.FileName, sPath, sName, sExt)
             ' A temporary .xml path is made from the chosen name. It and the target are deleted
             ' before saving, and the temporary file is deleted again whatever the save result.
-            tmp = fs & ds & ".xml"
+            tmp = sPath & sName & ".xml"
 
             DeleteFileName(dlgSave.FileName) : DeleteFileName(tmp)
             If SaveExcelWorkbook(AxSpreadsheet1, tmp, dlgSave.FileName, xlWorkbookNormal) Then
@@ -539,7 +539,7 @@ Public Class frmPivotWiz
     ''' before the call are never unhidden here. j counts the header plus visible data rows; for
     ''' example, 3 visible matches give 4.
     ''' </summary>
-    Public Sub FilterWindow1(ByVal xls As AxOWC11.AxSpreadsheet, ByVal cg As Integer, ByVal What1 As String, ByVal SNo As Integer)
+    Public Sub FilterWindow(ByVal xls As AxOWC11.AxSpreadsheet, ByVal cg As Integer, ByVal What1 As String, ByVal SNo As Integer)
         Dim r As Boolean, i As Integer, j As Integer = 1, bToInclude As Boolean
         ProgressBar2.Maximum = xls.ActiveSheet.UsedRange.Rows.Count - 1 : ProgressBar2.Value = 0
         ProgressBar2.Visible = True
@@ -613,8 +613,8 @@ Public Class frmPivotWiz
         End If
         pbCurrentPB = Nothing
 
-        FilterWindow1(xls1, cbxGroup1.SelectedIndex + 1, str, 1)
-        FilterWindow1(xls2, cbxGroup2.SelectedIndex + 1, str, 2)
+        FilterWindow(xls1, cbxGroup1.SelectedIndex + 1, str, 1)
+        FilterWindow(xls2, cbxGroup2.SelectedIndex + 1, str, 2)
 
         frmMain.Activate()
     End Sub

@@ -17,7 +17,7 @@ Public Class ToolTests
     <Fact>
     Public Sub PivotTableTotalsBothSheetsAndDrillsDown()
         Dim f As frmMain = Books.Both({"Ref,Amount", "A,10", "B,5", "A,15"}, {"Ref,Paid", "a,20", "C,3"})
-        f.Button1.PerformClick()
+        f.bPivot.PerformClick()
         Dim p As frmPivotWiz = Global.Reconciliation.My.MyProject.Forms.frmPivotWiz
         p.cbxValue1.SelectedIndex = 1 : p.cbxValue2.SelectedIndex = 1
         p.flDifference.Checked = True : p.flPercentage.Checked = True : p.flComment.Checked = True
@@ -42,7 +42,7 @@ Public Class ToolTests
     <Fact>
     Public Sub PivotTableFiltersByValueListsAndStopsOnInvalidNumbers()
         Dim f As frmMain = Books.Both({"Ref,Amount", "A,10", "B,x", "A,15"}, {"Ref,Paid", "A,20"})
-        f.Button1.PerformClick()
+        f.bPivot.PerformClick()
         Dim p As frmPivotWiz = Global.Reconciliation.My.MyProject.Forms.frmPivotWiz
         p.cbxValue1.SelectedIndex = 1 : p.cbxValue2.SelectedIndex = 1
         p.rbError.Checked = True
@@ -66,11 +66,11 @@ Public Class ToolTests
     <Fact>
     Public Sub ToolsNeedColumnsAndExcludeEachOther()
         Dim f As frmMain = Ui.Main()
-        f.Button1.PerformClick()
+        f.bPivot.PerformClick()
         Assert.Equal("Spreadsheet 1: no columns found", Ui.Messages.Last())
         f = Books.Both({"Ref", "A"}, {"Ref", "A"})
         f.bNames.PerformClick()
-        f.Button1.PerformClick()
+        f.bPivot.PerformClick()
         Assert.Equal("Close the Names Matching Tool before using the Pivot Table Builder", Ui.Messages.Last())
     End Sub
 
@@ -89,7 +89,7 @@ Public Class ToolTests
         n.tMainValue.Text = "Smith Limited"
         Invoke(n, "OnPaint", New PaintEventArgs(n.CreateGraphics(), n.ClientRectangle))
         n.dbg2.CurrentCell = n.dbg2.Rows(0).Cells(1)
-        n.Button2.PerformClick()
+        n.bReplace2.PerformClick()
         n.dbg2.Rows(1).Cells(2).Value = DBNull.Value
         n.bUpdate2.PerformClick()
         Assert.Equal("Smith Limited", f.AxSpreadsheet2.ActiveSheet.Cells(2, 1).Text)

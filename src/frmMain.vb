@@ -39,9 +39,9 @@ Public Class frmMain
         ReturnToEdit = True                                                  ' Return to edit
     End Function
 
-    ' Finds a Value in the column Col of Spreasheet xlOjb 
+    ' Finds a Value in the column Col of Spreadsheet xlObj 
     ' Starting row # is StartRow
-    ' Number of row where the vakue is found or 0 (not found) will be returned
+    ' Number of row where the value is found or 0 (not found) will be returned
     Private Function FindValue(ByVal xlObj As AxSpreadsheet, ByVal What As Object, ByVal Col As Integer, ByVal StartRow As Integer, ByVal Text As Boolean, ByVal IgnoreCase As Boolean) As Integer
         Dim i As Integer
         Dim RowCnt As Integer
@@ -348,7 +348,7 @@ Public Class frmMain
         cbxValues.Text = ""
 
         Dim ColIdx1, ColIdx2 As Integer                                      ' Column index of selected Col1 and Col2
-        Dim xlWS, xlWD As AxSpreadsheet                                      ' POinters to Spreadsheets
+        Dim xlWS, xlWD As AxSpreadsheet                                      ' Pointers to Spreadsheets
         Dim pSearchCells As Object                                           ' Pointer to the cells of the searched column
         Dim RowCount1, RowCount2, i As Integer
         Dim CurText As String
@@ -384,7 +384,7 @@ Public Class frmMain
         xlWS.ScreenUpdating = False
         xlWD.ScreenUpdating = False
 
-        ' Fill Collection Pf Matching Records
+        ' Fill Collection Of Matching Records
         pSearchCells = xlWD.ActiveSheet.Range(xlWD.ActiveSheet.Cells(2, ColIdx2), xlWD.ActiveSheet.Cells(RowCount2, ColIdx2))  ' Set pointer to the searched column
         ' Row 1 holds the column headers, so data starts at row 2.
         For i = 2 To RowCount1

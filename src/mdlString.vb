@@ -41,7 +41,7 @@ Module mdlString
         NewStr = sSource.Trim
         If NewStr = "" Then Return ""
 
-        'CharCode 0 is discarded because oif diferent encoding and nsop words possibilities
+        'CharCode 0 is discarded because of different encodings and stop word possibilities
         For CharCode As Integer = 1 To NStopChars
             NewStr = NewStr.Replace(StopChars(CharCode), " ")
         Next CharCode
@@ -51,7 +51,7 @@ Module mdlString
 
     Function DeleteStopWords(ByVal sSource As String) As String
         ' Delete the stop words contained in the string sSource.
-        'Stiop words must be surrounded by blanks
+        'Stop words must be surrounded by blanks
 
         Dim NewStr As String
         Dim lastPos As Integer, SearchStr As String, Pos As Integer
@@ -65,7 +65,7 @@ Module mdlString
         For WordCode As Integer = 1 To NStopWords
             SearchStr = " " & StopWords(WordCode) & " "  'Stop words must be surrounded by blanks
             lastPos = SearchStr.Length - 2
-            Pos = InStr(1, NewStr.ToUpper, SearchStr) 'Search is case-int3ensitive
+            Pos = InStr(1, NewStr.ToUpper, SearchStr) 'Search is case-insensitive
             Do While Pos > 0
                 ' InStr gives a 1-based position of the leading blank, and Remove counts from 0.
                 ' So this removes only the word and keeps both of its blanks, e.g. " MR SMITH "
@@ -88,9 +88,9 @@ Module mdlString
         If NewStr = "" Then Return ""
 
         'First double blank inside the string
-        BlankPos = NewStr.IndexOf("  ") 'DoubleBlan
+        BlankPos = NewStr.IndexOf("  ") 'Double blank
         Do While BlankPos >= 0
-            'There is a double Blank in the string b
+            'There is a double blank in the string
 
             Length = NewStr.Length
             NBlanks = 0
@@ -129,9 +129,9 @@ Module mdlString
 
     Function StrCompare(ByVal s1 As String, ByVal s2 As String) As Integer
         'Compare two string
-        'Return a code that indicates thimr similarity
+        'Return a code that indicates their similarity
 
-        'First check EMpty Strings
+        'First check empty strings
         StrCompare = -1
 
         If String.IsNullOrEmpty(s1) Then
@@ -147,7 +147,7 @@ Module mdlString
         ' -1 means no result yet, and each stage exits once a code is set.
         If StrCompare >= 0 Then Exit Function
 
-        Dim S1Upper As String, S2Upper As String  'Uppercase copal of s1 and s2
+        Dim S1Upper As String, S2Upper As String  'Uppercase copies of s1 and s2
 
         S1Upper = s1.Trim.ToUpper
         S2Upper = s2.Trim.ToUpper
@@ -164,7 +164,7 @@ Module mdlString
         End If
         If StrCompare >= 0 Then Exit Function
 
-        'SErch for equal substrings
+        'Search for equal substrings
         If S1Upper = S2Upper Then
             ' 0 = equal
             StrCompare = cmpEqual
@@ -193,7 +193,7 @@ Module mdlString
             '4 = Got normalized  S1 In Normalized S2
             StrCompare = cmp1In2Norm
         ElseIf S1Upper.Contains(S2Upper) Then
-            '5 = Got Normalized S2 in Normalizde S1
+            '5 = Got Normalized S2 in Normalized S1
             StrCompare = cmp2In1Norm
         End If
 

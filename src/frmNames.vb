@@ -127,9 +127,7 @@ Public Class frmNames
         If cbxCol1.SelectedIndex < 0 Then Exit Sub
 
         Dim iColIndex As Integer = cbxCol1.SelectedIndex + 1
-        For iCnt As Integer = 1 To 255
-            ValList1(iColIndex).Clear()
-        Next
+        ValList1(iColIndex).Clear()
         rs1.Clear()
         rs2.Clear()
 

@@ -13,6 +13,7 @@ Public Class WorkbookTests
     <Fact>
     Public Sub OpenOfAFileThatIsNoWorkbookReportsIt()
         Dim bad As String = Path.Combine(Path.GetTempPath(), "recon-tests", "bad.xls")
+        Directory.CreateDirectory(Path.GetDirectoryName(bad))
         File.WriteAllText(bad, "not a workbook")
         Dim f As frmMain = Books.Load1(Ui.Main(), bad)
         Assert.StartsWith("Error opening file:", Ui.Messages.Single())
